@@ -764,4 +764,34 @@ Public Class MainForm
         btnSave_Click(Nothing, Nothing)
 
     End Sub
+
+    ''' <summary>
+    ''' Shows the pane titled with the task's name, calls work (which asks the service to start the
+    ''' task) and keeps the window responsive until the service reports no running task. The pane's
+    ''' status follows the task's progress, and its Cancel, shown for a cancellable task, calls
+    ''' cancelaction. oncomplete runs after the pane is hidden; an error in work skips it.
+    ''' </summary>
+    Private Sub goTask(ByVal name As String, ByVal work As Action, ByVal oncomplete As Action, ByVal cancellable As Boolean, ByVal cancelaction As Action)
+        Dim showprogress As BackendClient.DatabaseStatusChangeEventHandler = Sub(stp) _glasspane.SetStatus(stp.status)
+        ShowGlasspane()
+        _glasspane.SetBigStatus(name)
+        _glasspane.SetStatus("")
+        _glasspane.SetCancel(If(cancellable, cancelaction, Nothing))
+        AddHandler _bc.DatabaseStatusChange, showprogress
+        Try
+            If work IsNot Nothing Then work()
+            While _bc.CurrentTask IsNot Nothing
+                Application.DoEvents()
+                Thread.Sleep(100)
+            End While
+        Catch ex As Exception
+            HideGlasspane()
+            msgboxerror(ex)
+            Return
+        Finally
+            RemoveHandler _bc.DatabaseStatusChange, showprogress
+        End Try
+        HideGlasspane()
+        If oncomplete IsNot Nothing Then oncomplete()
+    End Sub
 End Class
