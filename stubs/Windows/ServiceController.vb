@@ -51,7 +51,7 @@ Namespace System.ServiceProcess
             If Status = ServiceControllerStatus.Running Then
                 Throw New InvalidOperationException(String.Format("Cannot start service {0} on computer '.'.", ServiceName))
             End If
-            Process.Start(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "SiBackendService.exe"))
+            Process.Start(Path.Combine(Path.GetDirectoryName(GetType(ServiceController).Assembly.Location), "SiBackendService.exe"))
         End Sub
 
         Public Sub [Stop]()
