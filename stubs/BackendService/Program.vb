@@ -65,15 +65,20 @@ Module Program
         Return state
     End Function
 
+    ''' <summary>Reads the state file; the licence is valid until its Expires date.</summary>
     Private Function Load() As ServiceState
-        Dim state = JsonConvert.DeserializeObject(Of ServiceState)(File.ReadAllText(StateFile))
-        state.License.Valid = Date.Now < state.License.Expires
-        state.License.Status = If(state.License.Valid, If(state.License.IsTrial, "Trial", "Licensed"), "Expired")
-        Return state
+        SyncLock Gate
+            Dim state = JsonConvert.DeserializeObject(Of ServiceState)(File.ReadAllText(StateFile))
+            state.License.Valid = Date.Now < state.License.Expires
+            state.License.Status = If(state.License.Valid, If(state.License.IsTrial, "Trial", "Licensed"), "Expired")
+            Return state
+        End SyncLock
     End Function
 
     Private Sub Save(ByVal state As ServiceState)
-        File.WriteAllText(StateFile, JsonConvert.SerializeObject(state, Formatting.Indented))
+        SyncLock Gate
+            File.WriteAllText(StateFile, JsonConvert.SerializeObject(state, Formatting.Indented))
+        End SyncLock
     End Sub
 
     Private Sub Answer(ByVal context As HttpListenerContext)
