@@ -285,6 +285,10 @@ Public Class JobTests
                         h.Answer(DialogResult.OK)
                         h.Form.btnActivateRetail.PerformClick()
                         Assert.Equal({"Activate Retail Version", "Activation Code Required", "The licence server refused the code: this stand-in issues no licences"}, h.Seen)
+
+                        Dim ui = Harness.Launch("/activate")
+                        h.WaitFor(Function() Harness.X("search --name ""^Enter the activation code of your retail copy$""") <> "")
+                        ui.Kill()
                     End Sub)
     End Sub
 
