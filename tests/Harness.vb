@@ -26,6 +26,7 @@ Public Class Harness
     Private ReadOnly _replies As New Queue(Of KeyValuePair(Of Func(Of Form, Boolean), Action(Of Form)))
     Private ReadOnly _handled As New HashSet(Of Form)
     Private _timer As System.Windows.Forms.Timer
+    Private ReadOnly _known As New HashSet(Of Long)
 
     Shared Sub New()
         Dim ui As New Thread(Sub()
@@ -164,17 +165,20 @@ Public Class Harness
         control.GetType().GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(control, {If(e, EventArgs.Empty)})
     End Sub
 
-    ''' <summary>Starts the built program as its own process, with these arguments.</summary>
-    Public Shared Function Launch(ByVal args As String) As Process
+    ''' <summary>Starts the built program as its own process, with these arguments, noting the X
+    ''' windows already there so that Windows finds only the program's own.</summary>
+    Public Function Launch(ByVal args As String) As Process
+        _known.Clear()
+        _known.UnionWith(Windows("."))
         Return Process.Start(New ProcessStartInfo(Path.Combine(Bin, "BackendUI.exe"), args) With {.UseShellExecute = False})
     End Function
 
-    ''' <summary>Runs xdotool on the display and gives the last line it printed: the newest window found.</summary>
-    Public Shared Function X(ByVal args As String) As String
-        Dim tool = Process.Start(New ProcessStartInfo("xdotool", args) With {.UseShellExecute = False, .RedirectStandardOutput = True})
-        Dim output = tool.StandardOutput.ReadToEnd()
+    ''' <summary>The X windows named by the pattern that came after the launch, oldest first.</summary>
+    Public Function Windows(ByVal name As String) As List(Of Long)
+        Dim tool = Process.Start(New ProcessStartInfo("xdotool", "search --name """ & name & """") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Dim found = tool.StandardOutput.ReadToEnd().Split({vbLf}, StringSplitOptions.RemoveEmptyEntries).Select(Function(id) CLng(id)).ToList()
         tool.WaitForExit()
-        Return output.Trim().Split(CChar(vbLf)).Last()
+        Return found.Where(Function(id) Not _known.Contains(id)).OrderBy(Function(id) id).ToList()
     End Function
 
     Public Sub WaitFor(ByVal condition As Func(Of Boolean), Optional ByVal seconds As Integer = 30, Optional ByVal pump As Boolean = True)

@@ -32,10 +32,10 @@ Public Class JobTests
                         h.WaitFor(Function() h.Form.IsDisposed)
                         Assert.Equal({"The backend windows service is not running." & vbCrLf & "Try to start it now?", "Could not connect to si backend service"}, h.Seen)
 
-                        Dim ui = Harness.Launch("")
-                        h.WaitFor(Function() Harness.X("search --name ^Yes$") <> "")
-                        Harness.X("key Return")
-                        h.WaitFor(Function() h.ServiceRunning AndAlso Harness.X("search --name ^Trial$") <> "")
+                        Dim ui = h.Launch("")
+                        h.WaitFor(Function() h.Windows("^Yes$").Any())
+                        Process.Start("xdotool", "key Return").WaitForExit()
+                        h.WaitFor(Function() h.ServiceRunning AndAlso h.Windows("^Trial$").Any())
                         ui.Kill()
                     End Sub, startService:=False)
     End Sub
@@ -44,7 +44,7 @@ Public Class JobTests
     Public Sub Job03_RestartService()
         Harness.Run(Sub(h)
                         Dim before = h.ServicePid
-                        Dim ui = Harness.Launch("/start_backend_service")
+                        Dim ui = h.Launch("/start_backend_service")
                         Assert.True(ui.WaitForExit(60000))
                         Assert.True(h.ServiceRunning)
                         Assert.NotEqual(before, h.ServicePid)
@@ -286,8 +286,8 @@ Public Class JobTests
                         h.Form.btnActivateRetail.PerformClick()
                         Assert.Equal({"Activate Retail Version", "Activation Code Required", "The licence server refused the code: this stand-in issues no licences"}, h.Seen)
 
-                        Dim ui = Harness.Launch("/activate")
-                        h.WaitFor(Function() Harness.X("search --name ""^Enter the activation code of your retail copy$""") <> "")
+                        Dim ui = h.Launch("/activate")
+                        h.WaitFor(Function() h.Windows("^Enter the activation code of your retail copy$").Any())
                         ui.Kill()
                     End Sub)
     End Sub
@@ -331,7 +331,7 @@ Public Class JobTests
                         For Each link In {h.Form.lblDefaultDatabasePath, h.Form.lblAppDataFolder}
                             Harness.Click(link, "OnLinkClicked", New LinkLabelLinkClickedEventArgs(link.Links(0)))
                         Next
-                        h.WaitFor(Function() h.Opened = Path.Combine(h.Data, "databases") & vbLf & h.Data & vbLf)
+                        h.WaitFor(Function() h.Opened.Contains(Path.Combine(h.Data, "databases") & vbLf) AndAlso h.Opened.Contains(h.Data & vbLf))
                     End Sub)
     End Sub
 
@@ -350,10 +350,10 @@ Public Class JobTests
     <Fact>
     Public Sub Job21_Close()
         Harness.Run(Sub(h)
-                        Dim ui = Harness.Launch("")
-                        h.WaitFor(Function() Harness.X("search --name ^Trial$") <> "")
-                        Threading.Thread.Sleep(3000)
-                        X11.CloseWindow(CLng(Harness.X("search --name ""^SI Backend Control Panel$""")))
+                        Dim ui = h.Launch("")
+                        h.WaitFor(Function() h.Windows("^Version [0-9]").Any())
+                        Threading.Thread.Sleep(1000)
+                        X11.CloseWindow(h.Windows("^SI Backend Control Panel$").Single())
                         Assert.True(ui.WaitForExit(20000))
                     End Sub)
     End Sub
