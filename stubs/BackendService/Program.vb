@@ -90,7 +90,7 @@ Module Program
                 body = reader.ReadToEnd()
             End Using
             SyncLock Gate
-                reply = JsonConvert.SerializeObject(Handle(context.Request.Url.AbsolutePath.Trim("/"c), body, Load()))
+                reply = JsonConvert.SerializeObject(Handle(context.Request.Url.AbsolutePath.Trim("/"c), body))
             End SyncLock
         Catch ex As WebServiceException
             status = ex.StatusCode
@@ -105,9 +105,11 @@ Module Program
         context.Response.Close()
     End Sub
 
-    Private Function Handle(ByVal method As String, ByVal body As String, ByVal state As ServiceState) As Object
+    ''' <summary>Answers one call; the state file is read only by the calls that use it.</summary>
+    Private Function Handle(ByVal method As String, ByVal body As String) As Object
         Select Case method
             Case "serverinfo"
+                Dim state = Load()
                 Return New ServerInfo With {.databases = state.Databases, .License = state.License, .update_available = _updateAvailable, .update_available_date = _updateDate}
             Case "task"
                 Dim since = JsonConvert.DeserializeObject(Of Integer?)(body)
@@ -115,13 +117,14 @@ Module Program
             Case "settings"
                 Return New ServerSettings With {.DefaultDatabaseFolder = DatabaseFolder, .AppFolder = _data, .FileFolder = FileFolder}
             Case "backupsettings"
-                Return BackupSettings(state)
+                Return BackupSettings(Load())
             Case "setbackupsettings"
+                Dim state = Load()
                 state.BackupSettings = JsonConvert.DeserializeObject(Of ServerBackupSettings)(body)
                 Save(state)
                 Return BackupSettings(Load())
             Case "retrieve"
-                Return Database(state, JsonConvert.DeserializeObject(Of String)(body))
+                Return Database(Load(), JsonConvert.DeserializeObject(Of String)(body))
             Case "checkupdate"
                 _updateAvailable = File.Exists(UpdateFile) AndAlso File.GetLastWriteTime(UpdateFile) > File.GetLastWriteTime(Reflection.Assembly.GetExecutingAssembly().Location)
                 _updateDate = If(File.Exists(UpdateFile), File.GetLastWriteTime(UpdateFile), Date.MinValue)
@@ -132,6 +135,7 @@ Module Program
             Case "demotaskcancel"
                 _cancel = True
             Case "createdatabase", "attach", "detach"
+                Dim state = Load()
                 If Not state.License.Valid Then Throw New WebServiceException(402, "The licence is not valid: " & state.License.Status)
                 Return Registration(method, body, state)
             Case Else
@@ -146,7 +150,7 @@ Module Program
                 Dim name = JsonConvert.DeserializeObject(Of String)(body)
                 StartTask("Create New Company Database", Sub() Register(name, Path.Combine(DatabaseFolder, name & ".fdb"), Nothing))
             Case "attach"
-                If _taskName IsNot Nothing Then Throw New WebServiceException(503, "Busy with " & _taskName & ", try again later")
+                RefuseWhileBusy()
                 Dim db = JsonConvert.DeserializeObject(Of ServerDatabase)(body)
                 db.ID = Guid.NewGuid().ToString()
                 state.Databases.Add(db)
@@ -183,7 +187,7 @@ Module Program
 
     ''' <summary>Runs one task at a time on a background thread; its progress goes to the history.</summary>
     Private Sub StartTask(ByVal name As String, ByVal work As Action)
-        If _taskName IsNot Nothing Then Throw New WebServiceException(503, "Busy with " & _taskName & ", try again later")
+        RefuseWhileBusy()
         _taskName = name
         _cancel = False
         Report(Nothing, name & " started")
@@ -196,6 +200,11 @@ Module Program
                     Report(Nothing, name & " failed: " & ex.Message, True, True)
                 End Try
             End Sub)
+    End Sub
+
+    ''' <summary>A task or an attach asked for while a task runs is answered 503.</summary>
+    Private Sub RefuseWhileBusy()
+        If _taskName IsNot Nothing Then Throw New WebServiceException(503, "Busy with " & _taskName & ", try again later")
     End Sub
 
     Private Sub Report(ByVal current As String, ByVal status As String, Optional ByVal failure As Boolean = False, Optional ByVal complete As Boolean = False)
