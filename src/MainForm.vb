@@ -106,6 +106,8 @@ Public Class MainForm
         ' Settings tab are lost whenever this runs.
         _backupsettings = _bc.getBackupSettings
         bsBackupSettings.DataSource = _backupsettings
+        ' Mono's BindingSource drops the designer's DataMember "Locations", so the grid is bound to the list itself.
+        LocationsBindingSource.DataSource = _backupsettings.Locations
 
         If _serverinfo.update_available Then
             lblUpdateAvail.Text = String.Format("Update Available" & vbCrLf & "{0:dd MMM yyyy HH:mm}", _serverinfo.update_available_date)
@@ -478,6 +480,8 @@ Public Class MainForm
             ' rebound, so the grid shows what was saved.
             _backupsettings = _bc.setBackupSettings(_backupsettings)
             bsBackupSettings.DataSource = _backupsettings
+            ' Mono's BindingSource drops the designer's DataMember "Locations", so the grid is bound to the list itself.
+            LocationsBindingSource.DataSource = _backupsettings.Locations
 
         Catch ex As Exception
             msgboxerror(ex)
@@ -519,7 +523,8 @@ Public Class MainForm
         If backupL Is Nothing Then Exit Sub
         If Not ConfirmSerious("Are you sure?") Then Exit Sub
 
-        _backupsettings.Locations.Remove(backupL)
+        ' Removed through the binding source, so Mono's grid is told before the list is swapped for a shorter one.
+        LocationsBindingSource.Remove(backupL)
         btnSave_Click(Nothing, Nothing)
 
     End Sub

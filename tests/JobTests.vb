@@ -209,9 +209,25 @@ Public Class JobTests
                         h.Pick(folder)
                         h.Form.btnAddBackupLocation.PerformClick()
                         Assert.Equal({"//server/backup", folder}, locations())
+                        Dim rows = Function() h.Form.LocationsDataGridView.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells(0).Value)).ToList()
+                        Assert.Equal({"//server/backup", folder}, rows())
+
+                        Dim before = h.Seen.Count
+                        h.Form.LocationsDataGridView.CurrentCell = h.Form.LocationsDataGridView.Rows(1).Cells(0)
+                        h.Answer(DialogResult.No)
+                        h.Form.RemoveThisBackupLocationToolStripMenuItem.PerformClick()
+                        Assert.Equal({"//server/backup", folder}, locations())
+                        h.Answer(DialogResult.Yes)
+                        h.Answer(DialogResult.OK) ' an error box, were there one, is answered and seen
+                        h.Form.RemoveThisBackupLocationToolStripMenuItem.PerformClick()
+                        Assert.Equal({"Are you sure?", "Are you sure?"}, h.Seen.Skip(before))
+                        Assert.Equal({"//server/backup"}, locations())
+                        Assert.Equal({"//server/backup"}, rows())
 
                         h.Open()
                         Assert.Equal("3", h.Form.Backups2keepTextBox.Text)
+                        h.Form.TabControl1.SelectedTab = h.Form.TabPage2
+                        Assert.Equal({"//server/backup"}, rows())
                     End Sub)
     End Sub
 
