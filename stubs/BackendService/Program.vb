@@ -122,7 +122,7 @@ Module Program
                 Dim state = Load()
                 state.BackupSettings = JsonConvert.DeserializeObject(Of ServerBackupSettings)(body)
                 Save(state)
-                Return BackupSettings(Load())
+                Return BackupSettings(state)
             Case "retrieve"
                 Return Database(Load(), JsonConvert.DeserializeObject(Of String)(body))
             Case "checkupdate"
