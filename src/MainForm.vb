@@ -5,6 +5,7 @@ Imports BackendServiceClient
 Public Class MainForm
     Dim _glasspane As ProgressPane = Nothing
     Dim _monitoring As Boolean = False
+    Dim _monitorrun As Integer = 0
     ''' <summary>
     ''' Errors from stopping the client are swallowed so that closing is never blocked. This
     ''' includes the case where _bc is still Nothing because no connection was ever made.
@@ -239,18 +240,23 @@ Public Class MainForm
 
             Dim sc As New System.ServiceProcess.ServiceController()
             sc.ServiceName = "sibackend"
-            If sc.Status <> ServiceProcess.ServiceControllerStatus.Running Then
-                If MsgBox("The backend windows service is not running." & vbCrLf & "Try to start it now?", MsgBoxStyle.YesNo + MsgBoxStyle.Question, "Si") = MsgBoxResult.Yes Then
-                    Try
-                        ' Declining the elevation prompt throws here, and the form closes.
-                        ElevatedExecuteWithArgWait("/start_backend_service")
-                    Catch ex As Exception
-                        msgboxerror(ex.Message)
-                        Me.Close()
-                        Exit Sub
-                    End Try
+            Try
+                If sc.Status <> ServiceProcess.ServiceControllerStatus.Running Then
+                    If MsgBox("The backend windows service is not running." & vbCrLf & "Try to start it now?", MsgBoxStyle.YesNo + MsgBoxStyle.Question, "Si") = MsgBoxResult.Yes Then
+                        Try
+                            ' Declining the elevation prompt throws here, and the form closes.
+                            ElevatedExecuteWithArgWait("/start_backend_service")
+                        Catch ex As Exception
+                            msgboxerror(ex.Message)
+                            Me.Close()
+                            Exit Sub
+                        End Try
+                    End If
                 End If
-            End If
+            Catch ex As InvalidOperationException
+                ' The service is not installed, so no start is offered. The second attempt below
+                ' reports the error.
+            End Try
         End If
 
         Try
@@ -411,7 +417,8 @@ Public Class MainForm
 
             End If
 
-
+        Catch ex As Exception
+            msgboxerror(ex)
         End Try
 
     End Sub
@@ -654,14 +661,21 @@ Public Class MainForm
     ''' about 2 s later. When it stops, the backlog and user values are cleared on the UI thread.
     ''' </summary>
     Private Sub MonitorLoop()
-        While _monitoring
+        ' A loop whose monitoring was stopped and started again within its sleep ends: the new
+        ' start has another number. The newer loop clears the values when it stops.
+        Dim run = _monitorrun
+        While _monitoring AndAlso run = _monitorrun
             Try
                 If _databases IsNot Nothing Then
 
-                    For Each db In _databases
+                    ' The list is copied, and each row set, on the UI thread, where the grid and
+                    ' refreshes use them.
+                    For Each db In DirectCast(Me.Invoke(Function() New Generic.List(Of DatabaseExt)(_databases)), Generic.List(Of DatabaseExt))
                         Dim serdb = _bc.DatabaseClient.Retrieve(db.ID)
-                        db.TransactionBacklog = serdb.TransactionBacklog
-                        db.ActiveUsers = serdb.ActiveUsers
+                        Me.Invoke(Sub()
+                                      db.TransactionBacklog = serdb.TransactionBacklog
+                                      db.ActiveUsers = serdb.ActiveUsers
+                                  End Sub)
 
                     Next
                 End If
@@ -671,6 +685,7 @@ Public Class MainForm
             Thread.Sleep(2000)
 
         End While
+        If run <> _monitorrun Then Exit Sub
         Try
             Me.Invoke(Sub()
                           For Each db In _databases
@@ -690,6 +705,7 @@ Public Class MainForm
     Private Sub btnMonitor_Click(sender As System.Object, e As System.EventArgs) Handles btnMonitor.Click
         If Not _monitoring Then
             _monitoring = True
+            _monitorrun += 1
             ThreadPool.QueueUserWorkItem(AddressOf MonitorLoop)
         Else
             _monitoring = False

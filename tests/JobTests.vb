@@ -32,6 +32,18 @@ Public Class JobTests
                         h.WaitFor(Function() h.Form.IsDisposed)
                         Assert.Equal({"The backend windows service is not running." & vbCrLf & "Try to start it now?", "Could not connect to si backend service"}, h.Seen)
 
+                        ' A service that is not installed (its program is missing): no start is offered, the failure is shown.
+                        Dim program = Path.Combine(Harness.Bin, "SiBackendService.exe")
+                        File.Move(program, program & ".off")
+                        Try
+                            h.Answer(DialogResult.OK)
+                            h.Open(ready:=False)
+                            h.WaitFor(Function() h.Form.IsDisposed)
+                        Finally
+                            File.Move(program & ".off", program)
+                        End Try
+                        Assert.Equal("Could not connect to si backend service", h.Seen.Last())
+
                         Dim ui = h.Launch("")
                         h.WaitFor(Function() h.Windows("^Yes$").Any())
                         Process.Start("xdotool", "key Return").WaitForExit()
@@ -85,6 +97,13 @@ Public Class JobTests
                         h.WaitFor(Function() h.Row("acme") IsNot Nothing)
                         Assert.Equal(file, h.Row("acme").DatabasePath)
                         Assert.Equal("acme", h.Row("acme").Description)
+
+                        Process.GetProcessById(h.ServicePid).Kill()
+                        h.WaitFor(Function() Not h.ServiceRunning)
+                        h.Pick(file)
+                        h.Answer(DialogResult.OK)
+                        h.Form.btnAttachDatabase.PerformClick()
+                        Assert.Contains("ConnectFailure", h.Seen.Last())
                     End Sub)
     End Sub
 
@@ -236,6 +255,8 @@ Public Class JobTests
         Harness.Run(Sub(h)
                         h.AddDatabase("acme")
                         h.Open()
+                        Dim offUiThread = False
+                        AddHandler h.Row("acme").PropertyChanged, Sub(sender, e) offUiThread = offUiThread OrElse h.Form.InvokeRequired
                         h.Form.btnMonitor.PerformClick()
                         Assert.Equal("Stop Monitoring", h.Form.btnMonitor.Text)
                         h.State(Sub(s)
@@ -246,6 +267,7 @@ Public Class JobTests
                         h.Form.btnMonitor.PerformClick()
                         Assert.Equal("Start Monitoring", h.Form.btnMonitor.Text)
                         h.WaitFor(Function() h.Row("acme").TransactionBacklog Is Nothing AndAlso h.Row("acme").ActiveUsers Is Nothing)
+                        Assert.False(offUiThread)
                     End Sub)
     End Sub
 

@@ -1,6 +1,7 @@
 ' Stand-in for System.ServiceProcess's ServiceController, which Mono does not implement on Linux.
 ' It knows one service, "sibackend": the service stand-in SiBackendService.exe beside this
-' assembly, which records its process id in <local application data>/sibackend/service.pid.
+' assembly, which records its process id in <local application data>/sibackend/service.pid. The
+' service counts as installed while that program is there.
 Imports System.IO
 
 Namespace System.ServiceProcess
@@ -24,10 +25,16 @@ Namespace System.ServiceProcess
 
         Private ReadOnly Property PidFile As String
             Get
-                If ServiceName <> "sibackend" Then
+                If ServiceName <> "sibackend" OrElse Not File.Exists(Program) Then
                     Throw New InvalidOperationException(String.Format("Service {0} was not found on computer '.'.", ServiceName))
                 End If
                 Return Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData), "sibackend", "service.pid")
+            End Get
+        End Property
+
+        Private Shared ReadOnly Property Program As String
+            Get
+                Return Path.Combine(Path.GetDirectoryName(GetType(ServiceController).Assembly.Location), "SiBackendService.exe")
             End Get
         End Property
 
@@ -51,7 +58,7 @@ Namespace System.ServiceProcess
             If Status = ServiceControllerStatus.Running Then
                 Throw New InvalidOperationException(String.Format("Cannot start service {0} on computer '.'.", ServiceName))
             End If
-            Process.Start(Path.Combine(Path.GetDirectoryName(GetType(ServiceController).Assembly.Location), "SiBackendService.exe"))
+            Process.Start(Program)
         End Sub
 
         Public Sub [Stop]()
