@@ -590,7 +590,11 @@ Public Class MainForm
         f._bc = _bc
         f._requestcode = _serverinfo.License.LicenseRequestCode
         f.ShowDialog()
-        RefreshServerInfo()
+        Try
+            RefreshServerInfo()
+        Catch ex As Exception
+            msgboxerror(ex)
+        End Try
     End Sub
 
     Private Sub btnDownloadUpdate_Click(sender As System.Object, e As System.EventArgs) Handles btnDownloadUpdate.Click
@@ -751,7 +755,11 @@ Public Class MainForm
         f.ShowDialog()
         f.Dispose()
 
-        RefreshServerInfo()
+        Try
+            RefreshServerInfo()
+        Catch ex As Exception
+            msgboxerror(ex)
+        End Try
 
     End Sub
 

@@ -305,6 +305,14 @@ Public Class JobTests
                         Assert.Equal({"The licence server could not renew the licence: this stand-in issues no licences", "License",
                                       "License Code Required", "The licence server refused the code: this stand-in issues no licences"}, h.Seen)
                         Assert.Equal(CStr(h.State()("License")("LicenseRequestCode")), requestcode)
+
+                        Process.GetProcessById(h.ServicePid).Kill()
+                        h.WaitFor(Function() Not h.ServiceRunning)
+                        h.Answer(DialogResult.OK)
+                        h.Use(Of LicenseRenewForm)(Sub(f) f.Close())
+                        h.Answer(DialogResult.OK)
+                        h.Form.btnRenew.PerformClick()
+                        Assert.Contains("ConnectFailure", h.Seen.Last())
                     End Sub)
     End Sub
 
@@ -327,6 +335,13 @@ Public Class JobTests
                         Dim ui = h.Launch("/activate")
                         h.WaitFor(Function() h.Windows("^Enter the activation code of your retail copy$").Any())
                         ui.Kill()
+
+                        Process.GetProcessById(h.ServicePid).Kill()
+                        h.WaitFor(Function() Not h.ServiceRunning)
+                        h.Use(Of RetailRegisterForm)(Sub(f) f.Close())
+                        h.Answer(DialogResult.OK)
+                        h.Form.btnActivateRetail.PerformClick()
+                        Assert.Contains("ConnectFailure", h.Seen.Last())
                     End Sub)
     End Sub
 
