@@ -83,6 +83,13 @@ Public Class Harness
         WaitFor(Function() ServiceRunning, pump:=False)
     End Sub
 
+    Public Sub StopService()
+        For Each p In Process.GetProcesses().Where(Function(x) x.Id = ServicePid)
+            p.Kill()
+        Next
+        WaitFor(Function() Not ServiceRunning, pump:=False)
+    End Sub
+
     Public ReadOnly Property ServicePid As Integer
         Get
             Dim pidfile = Path.Combine(Data, "service.pid")
@@ -255,9 +262,7 @@ Public Class Harness
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        For Each p In Process.GetProcesses().Where(Function(x) x.Id = ServicePid)
-            p.Kill()
-        Next
+        StopService()
         Try
             Directory.Delete(Home, True)
         Catch ex As IOException

@@ -98,8 +98,7 @@ Public Class JobTests
                         Assert.Equal(file, h.Row("acme").DatabasePath)
                         Assert.Equal("acme", h.Row("acme").Description)
 
-                        Process.GetProcessById(h.ServicePid).Kill()
-                        h.WaitFor(Function() Not h.ServiceRunning)
+                        h.StopService()
                         h.Pick(file)
                         h.Answer(DialogResult.OK)
                         h.Form.btnAttachDatabase.PerformClick()
@@ -306,8 +305,7 @@ Public Class JobTests
                                       "License Code Required", "The licence server refused the code: this stand-in issues no licences"}, h.Seen)
                         Assert.Equal(CStr(h.State()("License")("LicenseRequestCode")), requestcode)
 
-                        Process.GetProcessById(h.ServicePid).Kill()
-                        h.WaitFor(Function() Not h.ServiceRunning)
+                        h.StopService()
                         h.Answer(DialogResult.OK)
                         h.Use(Of LicenseRenewForm)(Sub(f) f.Close())
                         h.Answer(DialogResult.OK)
@@ -336,8 +334,7 @@ Public Class JobTests
                         h.WaitFor(Function() h.Windows("^Enter the activation code of your retail copy$").Any())
                         ui.Kill()
 
-                        Process.GetProcessById(h.ServicePid).Kill()
-                        h.WaitFor(Function() Not h.ServiceRunning)
+                        h.StopService()
                         h.Use(Of RetailRegisterForm)(Sub(f) f.Close())
                         h.Answer(DialogResult.OK)
                         h.Form.btnActivateRetail.PerformClick()
