@@ -196,7 +196,6 @@ Public Class MainForm
         OwnProcess.UseShellExecute = True
         OwnProcess.WorkingDirectory = Environment.CurrentDirectory
 
-        Dim CodeBase As Uri = New Uri(System.Reflection.Assembly.GetExecutingAssembly().GetName.CodeBase)
         OwnProcess.FileName = Application.ExecutablePath
 
         If Not IsAdmin Then
