@@ -389,7 +389,6 @@ Public Class MainForm
         ' A cancelled dialog leaves FileName empty and ends the click here.
         If String.IsNullOrEmpty(db) Then Exit Sub
 
-        Dim databasedir As String = db
         ' The name is the file name without its extension, lowercased. For example,
         ' "C:\Data\Acme.FDB" gives "acme", which is used as both Description and DatabaseName.
         Dim dbname As String = IO.Path.GetFileNameWithoutExtension(db)
@@ -397,7 +396,7 @@ Public Class MainForm
         dbname = dbname.ToLowerInvariant()
 
         Dim server As New ServerDatabase
-        server.DatabasePath = databasedir
+        server.DatabasePath = db
         server.Description = dbname
         server.DatabaseName = dbname
 
