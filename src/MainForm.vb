@@ -423,7 +423,7 @@ Public Class MainForm
     ''' <summary>
     ''' stp.current is compared against each row's Description.
     ''' </summary>
-    Private Sub _bc_DatabaseUpgradeStatus(ByVal stp As BackendServiceClient.ServerTaskProgress) Handles _bc.DatabaseStatusChange
+    Private Sub _bc_DatabaseStatusChange(ByVal stp As ServerTaskProgress) Handles _bc.DatabaseStatusChange
 
         'stp.current = databasename
         Dim current As String = stp.current
