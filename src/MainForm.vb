@@ -50,7 +50,7 @@ Public Class MainForm
 
         Dim match As DatabaseExt = Nothing
         ' Matching is by ID. If several local entries share an ID, the last one wins.
-        For Each db In (_serverinfo.databases)
+        For Each db In _serverinfo.databases
             Dim MatchFound As Boolean = False
             For Each dbb In _databases
                 If db.ID = dbb.ID Then
@@ -84,17 +84,17 @@ Public Class MainForm
         Next
 
         'Remove those not found
-        For Each ex In New Generic.List(Of DatabaseExt)(_databases)
+        For Each dbb In New Generic.List(Of DatabaseExt)(_databases)
             Dim origfound As Boolean = False
             For Each db In _serverinfo.databases
-                If ex.ID = db.ID Then
+                If dbb.ID = db.ID Then
                     origfound = True
                 End If
             Next
             If origfound = False Then
                 ' Removing works here only because the loop walks a copy of _databases. Removing
                 ' from the live BindingList while enumerating it would throw.
-                _databases.Remove(ex)
+                _databases.Remove(dbb)
             End If
         Next
 
