@@ -129,7 +129,7 @@ Namespace BackendServiceClient
         End Function
 
         Private Shared Function Send(Of T)(ByVal url As String, ByVal method As String, ByVal body As Object) As T
-            Dim request = DirectCast(WebRequest.Create(url.TrimEnd("/"c) & "/" & method), HttpWebRequest)
+            Dim request = WebRequest.Create(url.TrimEnd("/"c) & "/" & method)
             request.Proxy = Nothing
             request.Method = "POST"
             request.ContentType = "application/json"
